@@ -54,14 +54,15 @@ Public Class Form1
         dtbl.Columns.Add("Item Name", GetType(String))
         dtbl.Columns.Add("Units", GetType(String))
 
-        ' Associates the table with the datagridview control
-        dgPlotItems.DataSource = dtbl    ' associate table with datagrid
-
         ' show plot items in settings array
         Dim index As Integer
         For index = 0 To My.Settings.PlotDataItems.Count - 1 Step 2
             dtbl.Rows.Add(New String() {My.Settings.PlotDataItems.Item(index), My.Settings.PlotDataItems.Item(index + 1)})
         Next index
+
+        ' Associates the table with the datagridview control
+        ' It is bound once filled: Mono's grid drops a row added to an empty table after binding.
+        dgPlotItems.DataSource = dtbl    ' associate table with datagrid
 
 
     End Sub
@@ -640,7 +641,6 @@ Public Class Form1
             Dim dtbl As New DataTable("ParentTable")
             dtbl.Columns.Add("Item Name", GetType(String))
             dtbl.Columns.Add("Units", GetType(String))
-            dgPlotItems.DataSource = dtbl
 
             str1 = sr.ReadLine
             str2 = sr.ReadLine
@@ -653,6 +653,8 @@ Public Class Form1
                 str1 = sr.ReadLine
                 str2 = sr.ReadLine
             End While
+            ' Bound once filled, as in Form1_Load.
+            dgPlotItems.DataSource = dtbl
 
         End Using
 

@@ -68,7 +68,7 @@ Public Class MonitorMain
         Select Case e.TabPageIndex
             Case 0 ' "Plot"
                 plotterControl1.becomeActive()
-            Case 2 ' Setup
+            Case 1 ' Setup
 
                 setupUI1.becomeActive()
 
