@@ -41,12 +41,11 @@ Public Class PlotterControl
     End Sub
 
     ''' <summary>
-    ''' Names each line after its column, or "name (units)" where the plot items list has an entry.
+    ''' Names a line "name (units)" where the plot items list has an entry for it. The others keep
+    ''' the names of their columns, which populateControls gave them.
     ''' </summary>
     Public Sub setTitles()
-        Dim table As DataTable = bindingSource1.DataSource
         For index = 0 To chart1.Series.Count - 1
-            chart1.Series(index).Name = table.Columns(index + 1).ColumnName
             If plotItems IsNot Nothing AndAlso plotItems.Count > 2 * index + 1 Then
                 chart1.Series(index).Name = plotItems(2 * index) & " (" & plotItems(2 * index + 1) & ")"
             End If
