@@ -15,7 +15,7 @@ Module Controller
     Private Const UploadSize As Integer = 5 + 16 * 200
 
     Private ReadOnly memory As New Dictionary(Of Integer, Double())
-    Private ReadOnly plots As New List(Of String())
+    Private ReadOnly plots As New List(Of Double()())
     Private deviceType As String
     Private samplePeriod As Double
     Private headerFile, uploadFile As Integer
@@ -36,7 +36,7 @@ Module Controller
                 index += 1
                 profileLines = File.ReadAllLines(args(index))
             Else
-                plots.Add(File.ReadAllLines(args(index)).Where(Function(line) line.Trim() <> "").ToArray())
+                plots.Add(File.ReadAllLines(args(index)).Where(Function(line) line.Trim() <> "").Select(AddressOf Cells).ToArray())
             End If
             index += 1
         End While
@@ -62,7 +62,7 @@ Module Controller
     ''' </summary>
     Private Sub Present(index As Integer)
         current = index
-        Dim addresses = Cells(plots(index)(0))
+        Dim addresses = plots(index)(0)
         Dim header(HeaderSize - 1) As Double
         header(1) = plots(index).Length - 1
         header(2) = samplePeriod
@@ -131,9 +131,9 @@ Module Controller
     Private Sub FillWindow(upload As Double())
         Dim start = CInt(upload(0)), count = CInt(upload(1))
         Dim rows = plots(current)
-        Dim items = Cells(rows(0)).Length
+        Dim items = rows(0).Length
         For sample = 0 To count - 1
-            Dim row = If(start + sample < rows.Length, Cells(rows(start + sample)), New Double(items - 1) {})
+            Dim row = If(start + sample < rows.Length, rows(start + sample), New Double(items - 1) {})
             For item = 0 To items - 1
                 If 5 + item * count + sample < upload.Length Then upload(5 + item * count + sample) = row(item)
             Next
