@@ -67,6 +67,11 @@ Public Class Form1
 
     End Sub
 
+    ' Mono's grid needs the row it has just added committed, or it ends the program.
+    Private Sub dgPlotItems_UserAddedRow(sender As Object, e As DataGridViewRowEventArgs) Handles dgPlotItems.UserAddedRow
+        BindingContext(dgPlotItems.DataSource).EndCurrentEdit()
+    End Sub
+
     Private Sub Form1_Closing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' RMC is Nothing if Connect was never clicked, so it is checked before pinging.

@@ -38,6 +38,7 @@ Partial Class PlotterControl
         '
         'dataGridView1
         '
+        Me.dataGridView1.AllowUserToAddRows = False
         Me.dataGridView1.Location = New System.Drawing.Point(3, 28)
         Me.dataGridView1.Name = "dataGridView1"
         Me.dataGridView1.Size = New System.Drawing.Size(360, 440)

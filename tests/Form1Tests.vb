@@ -206,6 +206,22 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Plot_item_typed_into_the_new_row_is_added_to_the_items()
+        Open("RMC150")
+        Dim grid = form.dgPlotItems
+        Dim typed = {"Pressure", "psi"}
+        For column = 0 To 1
+            grid.CurrentCell = grid.Rows(5).Cells(column)
+            grid.BeginEdit(False)
+            grid.EditingControl.Text = typed(column)
+        Next
+        grid.CurrentCell = grid.Rows(0).Cells(0)
+        form.Close()
+        Assert.Equal({"Targets Pos", "pu", "Actual Pos", "pu", "Target Vel", "pu/s", "Actual Vel", "pu/s", "Ctrl Output", "%", "Pressure", "psi"},
+            WindowsApplication1.My.MySettings.Default.PlotDataItems.Cast(Of String))
+    End Sub
+
+    <Fact>
     Public Sub Resize_fits_the_chart_beside_the_control_groups()
         Open("RMC150")
         form.ClientSize = New Size(1400, 700)

@@ -94,6 +94,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Public Sub New()
             DoubleBuffered = True
+            ResizeRedraw = True
             BackColor = Color.White
         End Sub
 
