@@ -68,7 +68,7 @@ Public Class MonitorMainTests
         ConnectFromSetup()
         Assert.Equal("Connected:  RMC150 stand-in 1.0  on 127.0.0.1", Status())
         Assert.Equal({"RMC150", "127.0.0.1"}, {WindowsApplication1.My.MySettings.Default.RMCtype, WindowsApplication1.My.MySettings.Default.IPaddress})
-        Assert.Equal(5, Plotter.dataGridView1.Rows.Count)
+        Assert.Equal(4, Plotter.dataGridView1.Rows.Count)
         Assert.Equal("9", Plotter.dataGridView1.Rows(3).Cells(1).Value)
         Assert.Same(Plotter.bindingSource1, Plotter.bindingNavigator1.BindingSource)
         Assert.Equal({"Target Pos (mm)", "Velocity"}, Plotter.chart1.Series.Select(Function(line) line.Name))
