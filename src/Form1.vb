@@ -122,6 +122,8 @@ Public Class Form1
     ''' form stays in the disconnected state.
     ''' </summary>
     Private Sub Connect()
+        ' A link left by a failed read or a lost connection is closed before it is replaced.
+        If Not RMC Is Nothing Then RMC.Disconnect()
         Select Case rmcType.Text
             Case "RMC70"
                 RMC = RMCLinkNET.RMCLink.CreateEthernetLink(RMCLinkNET.DeviceType.RMC70, IPAddrValue.Text)
@@ -147,8 +149,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Resets the controls and stops Timer1 only. The link itself is closed by the caller before
-    ''' this runs.
+    ''' Resets the controls and stops Timer1 only. The Disconnect button closes the link before this
+    ''' runs; after a failed read or a lost connection the next Connect closes it.
     ''' </summary>
     Private Sub Disconnect()
         'disable disconnect button, enable connect button
@@ -162,6 +164,7 @@ Public Class Form1
         Dim commandGraphics As Graphics
         commandGraphics = PlotDisplay.CreateGraphics() ' graphics for entire form
         commandGraphics.Clear(Color.White)         ' clear form
+        commandGraphics.Dispose()
 
         tbConnectedStatus.Text = "DISCONNECTED"
         tbConnectedStatus.ForeColor = Color.Red
@@ -769,8 +772,8 @@ Public Class Form1
         ' display quantities
         For PlotItemIndex = 0 To UBound(plotSet, 2)
             quantityText(PlotItemIndex, 0) = "<Quantity"
-            quantityText(PlotItemIndex, 1) = "Name=" & Chr(34) & CStr(itemNames(PlotItemIndex)) & Chr(34)
-            quantityText(PlotItemIndex, 2) = "Units=" & Chr(34) & CStr(units(PlotItemIndex)) & Chr(34)
+            quantityText(PlotItemIndex, 1) = "Name=" & Chr(34) & System.Security.SecurityElement.Escape(CStr(itemNames(PlotItemIndex))) & Chr(34)
+            quantityText(PlotItemIndex, 2) = "Units=" & Chr(34) & System.Security.SecurityElement.Escape(CStr(units(PlotItemIndex))) & Chr(34)
             quantityText(PlotItemIndex, 3) = "Formula=" & Chr(34) & CStr(regAddr(PlotItemIndex)) & Chr(34)
             quantityText(PlotItemIndex, 4) = "Filter=" & Chr(34) & "False" & Chr(34)
             quantityText(PlotItemIndex, 5) = "Type=" & Chr(34) & "REAL" & Chr(34)
