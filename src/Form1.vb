@@ -80,10 +80,8 @@ Public Class Form1
         End If
 
 
-        Dim dtbl As New DataTable("PlotItems")
-        ' The new table is replaced at once by the grid's source. Load and
-        ' ButtonReadFromFile_Click always bind a DataTable with name and units columns.
-        dtbl = dgPlotItems.DataSource
+        ' Load and ButtonReadFromFile_Click always bind a DataTable with name and units columns.
+        Dim dtbl As DataTable = dgPlotItems.DataSource
         Dim strCol As New System.Collections.Specialized.StringCollection
 
         For Each Row As System.Data.DataRow In dtbl.Rows
@@ -608,7 +606,6 @@ Public Class Form1
     ''' </summary>
     Private Sub ButtonSaveToFile_Click(sender As Object, e As EventArgs) Handles ButtonSaveToFile.Click
         ' save settings datagrid to file
-        Dim dtbl As DataTable
         Using sw As New StreamWriter(TextBoxSettingsFile.Text, False)
             ' save settings parameters to file
             sw.WriteLine(rmcType.Text)
@@ -620,8 +617,7 @@ Public Class Form1
             ' The Boolean is written as text and converted back implicitly at load.
             sw.WriteLine(cbSaveToFile.Checked)
             ' save plot settings to file
-            dtbl = New DataTable("PlotItems")
-            dtbl = dgPlotItems.DataSource
+            Dim dtbl As DataTable = dgPlotItems.DataSource
 
             For Each Row As System.Data.DataRow In dtbl.Rows
 
@@ -708,8 +704,7 @@ Public Class Form1
         firstLevelIndent = ChrW(9) & ChrW(9)
         secondLevelIndent = ChrW(9) & ChrW(9) & ChrW(9)
 
-        Dim FILE_NAME As String = PlotFileName
-        Dim plotFile As New System.IO.StreamWriter(FILE_NAME)
+        Dim plotFile As New System.IO.StreamWriter(PlotFileName)
 
         ' Indexed by item number. Items are capped at 16, so index 16 is never used.
         Dim penColor(16)
@@ -837,8 +832,7 @@ Public Class Form1
             & Str(myTime.Second) & Str(myTime.Millisecond)
         PlotFileName = (txtPlotPath.Text) & "\" & (txtPlotName.Text) & "_" & myUniqueTime & ".csv"
 
-        Dim FILE_NAME As String = PlotFileName
-        Dim plotFile As New System.IO.StreamWriter(FILE_NAME)
+        Dim plotFile As New System.IO.StreamWriter(PlotFileName)
 
         ' write data items items header
         Dim sample(UBound(plotSet, 1))
