@@ -205,10 +205,6 @@ Public Class Form1
     Private Sub CheckForPlot()
         Dim plotID As Integer
         Dim plotState As Integer
-        Dim SamplesPerItem = 200 ' this is max data length
-        Dim timerInterval = 5   ' seconds 
-        Dim timerOffest = 2 ' seconds 
-        Dim plotMaxSamples = 100
 
         ' While minimized, auto mode keeps ticking but makes no reads.
         If Me.WindowState = FormWindowState.Minimized Then Exit Sub
@@ -502,11 +498,8 @@ Public Class Form1
         Dim rowIndex As Integer
         Dim regAddr(15) As String
         Dim graphData() As Single
-        ReDim graphData(0)
         Dim itemNames() As String
-        ReDim itemNames(0)
         Dim units() As String
-        ReDim units(0)
 
         ' get RMC plot configuration details
         plotConfig = CInt(ComboBoxPlotConfig.Text)
@@ -560,8 +553,6 @@ Public Class Form1
         ' plot data to form
         ' Populate series data
         Dim intCol As Integer
-        intCol = 0
-        rowIndex = 0
         For intCol = 0 To dataItems - 1
             For rowIndex = 0 To UBound(plotData, 1)
                 PlotDisplay.Series(intCol).Points.AddXY(graphData(rowIndex), plotData(rowIndex, intCol))
@@ -793,8 +784,6 @@ Public Class Form1
         plotFile.Write(commandText)
         commandText = Nothing
 
-        Dim sample(UBound(plotSet, 1))
-
         For PlotRowIndex = 0 To UBound(plotSet, 1)
 
             ' Sample numbers start at 0. ItemN matches the Nth Item and Quantity tag above.
@@ -834,9 +823,7 @@ Public Class Form1
 
         Dim plotFile As New System.IO.StreamWriter(PlotFileName)
 
-        ' write data items items header
-        Dim sample(UBound(plotSet, 1))
-
+        ' write data items header
         For PlotItemIndex = 0 To UBound(plotSet, 2)
             If PlotItemIndex > 0 Then commandText = commandText + ","
             commandText = commandText + CStr(itemNames(PlotItemIndex))
