@@ -725,11 +725,11 @@ Public Class Form1
         commandText = commandText & ChrW(9) & "<Plot" & vbCrLf
         commandText = commandText & firstLevelIndent + "Name=" & Chr(34) & "Controller1:NoName:1" & Chr(34) & vbCrLf
         commandText = commandText & firstLevelIndent + "Comment = " & Chr(34) & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "SamplePeriodS=" & Chr(34) & CStr(plotPeriod) & Chr(34) & vbCrLf
+        commandText = commandText & firstLevelIndent + "SamplePeriodS=" & Chr(34) & plotPeriod & Chr(34) & vbCrLf
         commandText = commandText & firstLevelIndent + "CapturedDT=" & Chr(34) & "9999-01-01 0 01:01:01.001" & Chr(34) & vbCrLf
         commandText = commandText & firstLevelIndent + "LoopsPerInt=" & Chr(34) & "1" & Chr(34) & vbCrLf
         ' The item count is the number of plotSet columns, not the grid count.
-        commandText = commandText & firstLevelIndent + "Items=" & Chr(34) & CStr(UBound(plotSet, 2) + 1) & Chr(34) & vbCrLf
+        commandText = commandText & firstLevelIndent + "Items=" & Chr(34) & (UBound(plotSet, 2) + 1) & Chr(34) & vbCrLf
         commandText = commandText & firstLevelIndent + "FirstIntEver=" & Chr(34) & "0" & Chr(34) & ">" & vbCrLf
         commandText = commandText & firstLevelIndent + "<Controller" & vbCrLf
         commandText = commandText & secondLevelIndent + "ControllerType =" & Chr(34) & rmcType.Text & Chr(34) _
@@ -758,14 +758,14 @@ Public Class Form1
         ' display quantities
         For PlotItemIndex = 0 To UBound(plotSet, 2)
             quantityText(PlotItemIndex, 0) = "<Quantity"
-            quantityText(PlotItemIndex, 1) = "Name=" & Chr(34) & System.Security.SecurityElement.Escape(CStr(itemNames(PlotItemIndex))) & Chr(34)
-            quantityText(PlotItemIndex, 2) = "Units=" & Chr(34) & System.Security.SecurityElement.Escape(CStr(units(PlotItemIndex))) & Chr(34)
-            quantityText(PlotItemIndex, 3) = "Formula=" & Chr(34) & CStr(regAddr(PlotItemIndex)) & Chr(34)
+            quantityText(PlotItemIndex, 1) = "Name=" & Chr(34) & System.Security.SecurityElement.Escape(itemNames(PlotItemIndex)) & Chr(34)
+            quantityText(PlotItemIndex, 2) = "Units=" & Chr(34) & System.Security.SecurityElement.Escape(units(PlotItemIndex)) & Chr(34)
+            quantityText(PlotItemIndex, 3) = "Formula=" & Chr(34) & regAddr(PlotItemIndex) & Chr(34)
             quantityText(PlotItemIndex, 4) = "Filter=" & Chr(34) & "False" & Chr(34)
             quantityText(PlotItemIndex, 5) = "Type=" & Chr(34) & "REAL" & Chr(34)
             quantityText(PlotItemIndex, 6) = "DecPlaces=" & Chr(34) & "3" & Chr(34)
             quantityText(PlotItemIndex, 7) = "Graph=" & Chr(34) & "True" & Chr(34)
-            quantityText(PlotItemIndex, 8) = "Pen=" & Chr(34) & CStr(penColor(PlotItemIndex)) & Chr(34)
+            quantityText(PlotItemIndex, 8) = "Pen=" & Chr(34) & penColor(PlotItemIndex) & Chr(34)
             quantityText(PlotItemIndex, 9) = "AutoScale=" & Chr(34) & "True" & Chr(34)
             quantityText(PlotItemIndex, 10) = "AutoGroup=" & Chr(34) & "True" & Chr(34) & "/>"
         Next PlotItemIndex
@@ -787,9 +787,9 @@ Public Class Form1
         For PlotRowIndex = 0 To UBound(plotSet, 1)
 
             ' Sample numbers start at 0. ItemN matches the Nth Item and Quantity tag above.
-            commandText = commandText & "<Sample Int=" & Chr(34) & CStr(PlotRowIndex) & Chr(34)
+            commandText = commandText & "<Sample Int=" & Chr(34) & PlotRowIndex & Chr(34)
             For PlotItemIndex = 0 To UBound(plotSet, 2)
-                commandText = commandText & " Item" & CStr(PlotItemIndex) & "=" & Chr(34) & CStr(plotSet(PlotRowIndex, PlotItemIndex)) & Chr(34)
+                commandText = commandText & " Item" & PlotItemIndex & "=" & Chr(34) & plotSet(PlotRowIndex, PlotItemIndex) & Chr(34)
             Next PlotItemIndex
             commandText = commandText & " />" & vbCrLf
             plotFile.Write(commandText)
