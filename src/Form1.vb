@@ -159,10 +159,10 @@ Public Class Form1
         rmcType.Enabled = True
         IPAddrValue.Enabled = True
 
-        Dim commandGraphics As Graphics
-        commandGraphics = PlotDisplay.CreateGraphics() ' graphics for entire form
-        commandGraphics.Clear(Color.White)         ' clear form
-        commandGraphics.Dispose()
+        Dim plotGraphics As Graphics
+        plotGraphics = PlotDisplay.CreateGraphics() ' graphics for the chart
+        plotGraphics.Clear(Color.White)         ' clear chart
+        plotGraphics.Dispose()
 
         tbConnectedStatus.Text = "DISCONNECTED"
         tbConnectedStatus.ForeColor = Color.Red
@@ -282,16 +282,16 @@ Public Class Form1
 
 
         If xPosLim <> Nothing Then
-            Dim plotScaleW As Double
-            Dim plotScaleH As Double
-            plotScaleH = plotPanelHeightLim / plotPanelWidthLim
-            plotScaleW = xPosLim - xNegLim
+            Dim plotRangeX As Double
+            Dim plotPanelScale As Double
+            plotPanelScale = plotPanelHeightLim / plotPanelWidthLim
+            plotRangeX = xPosLim - xNegLim
             Dim plotRangeY As Double
             plotRangeY = yPosLim - yNegLim
             Dim plotScale As Double
-            plotScale = plotRangeY / plotScaleW
+            plotScale = plotRangeY / plotRangeX
 
-            If plotScale <= plotScaleH Then
+            If plotScale <= plotPanelScale Then
                 PlotDisplay.Width = plotPanelWidthLim
                 PlotDisplay.Height = plotScale * PlotDisplay.Width
             Else
@@ -407,8 +407,8 @@ Public Class Form1
 
     ''' <summary>
     ''' Uploads samples in blocks of 200. tempData is item-major: item i holds samples i*200 to
-    ''' i*200+199. Example: 450 samples gives Rows = Int(450 / 200) - 1 = 1. Blocks 0 and 1 fill
-    ''' rows 0 to 399, and the partial block fills rows 400 to 449.
+    ''' i*200+199. Example: 450 samples gives lastFullBlock = Int(450 / 200) - 1 = 1. Blocks 0
+    ''' and 1 fill rows 0 to 399, and the partial block fills rows 400 to 449.
     ''' </summary>
     Private Function ReadPlot(ByVal plotConfig, ByVal dataItems, ByVal plotSamples,
                                ByVal capturedSamples) As Single(,)
@@ -428,7 +428,7 @@ Public Class Form1
         End Select
 
         Dim plotData(1) As Integer
-        Dim Rows As Integer
+        Dim lastFullBlock As Integer
         ' Read max of 200 samples of all data items from specified plot
 
         plotData(0) = 1 ' start sample num
@@ -441,15 +441,15 @@ Public Class Form1
         ' order.
         ReDim plotSet((capturedSamples - 1), (dataItems - 1))
 
-        Rows = Int(capturedSamples / 200) - 1
+        lastFullBlock = Int(capturedSamples / 200) - 1
         Dim tempData((200 * dataItems)) As Single
         Dim plotParams(4) As Integer
 
         Dim i, j As Integer
-        ' When the loop ends, block is Rows + 1, and the partial block below uses that as its row
-        ' offset. With fewer than 200 samples, the loop body never runs, block stays 0, and the
-        ' partial block starts at row 0.
-        For block = 0 To Rows
+        ' When the loop ends, block is lastFullBlock + 1, and the partial block below uses that as
+        ' its row offset. With fewer than 200 samples, the loop body never runs, block stays 0, and
+        ' the partial block starts at row 0.
+        For block = 0 To lastFullBlock
             RMC.ReadLFile(plotBase + plotConfig, 0, plotParams, 0, 5)
             RMC.ReadFFile(plotBase + plotConfig, 5, tempData, 0, 200 * dataItems)
             For i = 0 To dataItems - 1   ' data id
@@ -579,15 +579,15 @@ Public Class Form1
     ''' Only fills the path box. Nothing is read until READ is clicked.
     ''' </summary>
     Private Sub ButtonBrowse_Click(sender As Object, e As EventArgs) Handles ButtonBrowse.Click
-        Dim fileName As OpenFileDialog = New OpenFileDialog
+        Dim fileDialog As OpenFileDialog = New OpenFileDialog
 
-        fileName.Title = "Open File Dialog"
-        fileName.InitialDirectory = "C:\"
-        fileName.Filter = "All files (*.*)|*.*|ini files (*.ini)|*.ini"
-        fileName.FilterIndex = 2
-        fileName.RestoreDirectory = True
-        If (fileName.ShowDialog() = DialogResult.OK) Then
-            TextBoxSettingsFile.Text = fileName.FileName
+        fileDialog.Title = "Open File Dialog"
+        fileDialog.InitialDirectory = "C:\"
+        fileDialog.Filter = "All files (*.*)|*.*|ini files (*.ini)|*.ini"
+        fileDialog.FilterIndex = 2
+        fileDialog.RestoreDirectory = True
+        If (fileDialog.ShowDialog() = DialogResult.OK) Then
+            TextBoxSettingsFile.Text = fileDialog.FileName
         End If
     End Sub
 
@@ -631,22 +631,22 @@ Public Class Form1
             ComboBoxPlotConfig.Text = sr.ReadLine
             cbSaveToFile.Checked = sr.ReadLine
 
-            Dim str1 As String = ""
-            Dim str2 As String = ""
+            Dim itemName As String = ""
+            Dim itemUnits As String = ""
             Dim dtbl As New DataTable("ParentTable")
             dtbl.Columns.Add("Item Name", GetType(String))
             dtbl.Columns.Add("Units", GetType(String))
 
-            str1 = sr.ReadLine
-            str2 = sr.ReadLine
+            itemName = sr.ReadLine
+            itemUnits = sr.ReadLine
 
             ' Reads name and units pairs until no name line remains. The grid is rebound to a
             ' fresh table, so earlier items are dropped.
-            While (str1 IsNot Nothing)
-                dtbl.Rows.Add(New String() {str1, str2})
+            While (itemName IsNot Nothing)
+                dtbl.Rows.Add(New String() {itemName, itemUnits})
 
-                str1 = sr.ReadLine
-                str2 = sr.ReadLine
+                itemName = sr.ReadLine
+                itemUnits = sr.ReadLine
             End While
             ' Bound once filled, as in Form1_Load.
             dgPlotItems.DataSource = dtbl
@@ -678,7 +678,7 @@ Public Class Form1
 
         Dim firstLevelIndent
         Dim secondLevelIndent
-        Dim commandText As String = ""
+        Dim fileText As String = ""
 
         Dim myTime As DateTime = Now()
         Dim myUniqueTime As String
@@ -717,22 +717,22 @@ Public Class Form1
         penColor(15) = "16#808000"
 
 
-        commandText = "<?xml version='1.0' encoding='utf-8'?>" & vbCrLf
-        commandText = commandText & "<PlotFolderRoot" & vbCrLf
-        commandText = commandText & ChrW(9) & "Name=" & Chr(34) & "Plot1" & Chr(34) & vbCrLf
-        commandText = commandText & ChrW(9) & "Comment=" & Chr(34) & Chr(34) & vbCrLf
-        commandText = commandText & ChrW(9) & "PlotFileVersion = " & Chr(34) & "1.1" & Chr(34) & ">" & vbCrLf
-        commandText = commandText & ChrW(9) & "<Plot" & vbCrLf
-        commandText = commandText & firstLevelIndent + "Name=" & Chr(34) & "Controller1:NoName:1" & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "Comment = " & Chr(34) & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "SamplePeriodS=" & Chr(34) & plotPeriod & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "CapturedDT=" & Chr(34) & "9999-01-01 0 01:01:01.001" & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "LoopsPerInt=" & Chr(34) & "1" & Chr(34) & vbCrLf
+        fileText = "<?xml version='1.0' encoding='utf-8'?>" & vbCrLf
+        fileText = fileText & "<PlotFolderRoot" & vbCrLf
+        fileText = fileText & ChrW(9) & "Name=" & Chr(34) & "Plot1" & Chr(34) & vbCrLf
+        fileText = fileText & ChrW(9) & "Comment=" & Chr(34) & Chr(34) & vbCrLf
+        fileText = fileText & ChrW(9) & "PlotFileVersion = " & Chr(34) & "1.1" & Chr(34) & ">" & vbCrLf
+        fileText = fileText & ChrW(9) & "<Plot" & vbCrLf
+        fileText = fileText & firstLevelIndent + "Name=" & Chr(34) & "Controller1:NoName:1" & Chr(34) & vbCrLf
+        fileText = fileText & firstLevelIndent + "Comment = " & Chr(34) & Chr(34) & vbCrLf
+        fileText = fileText & firstLevelIndent + "SamplePeriodS=" & Chr(34) & plotPeriod & Chr(34) & vbCrLf
+        fileText = fileText & firstLevelIndent + "CapturedDT=" & Chr(34) & "9999-01-01 0 01:01:01.001" & Chr(34) & vbCrLf
+        fileText = fileText & firstLevelIndent + "LoopsPerInt=" & Chr(34) & "1" & Chr(34) & vbCrLf
         ' The item count is the number of plotSet columns, not the grid count.
-        commandText = commandText & firstLevelIndent + "Items=" & Chr(34) & (UBound(plotSet, 2) + 1) & Chr(34) & vbCrLf
-        commandText = commandText & firstLevelIndent + "FirstIntEver=" & Chr(34) & "0" & Chr(34) & ">" & vbCrLf
-        commandText = commandText & firstLevelIndent + "<Controller" & vbCrLf
-        commandText = commandText & secondLevelIndent + "ControllerType =" & Chr(34) & rmcType.Text & Chr(34) _
+        fileText = fileText & firstLevelIndent + "Items=" & Chr(34) & (UBound(plotSet, 2) + 1) & Chr(34) & vbCrLf
+        fileText = fileText & firstLevelIndent + "FirstIntEver=" & Chr(34) & "0" & Chr(34) & ">" & vbCrLf
+        fileText = fileText & firstLevelIndent + "<Controller" & vbCrLf
+        fileText = fileText & secondLevelIndent + "ControllerType =" & Chr(34) & rmcType.Text & Chr(34) _
                       & "/>" & vbCrLf
 
         ' build <item .../> tags for xml  
@@ -747,9 +747,9 @@ Public Class Form1
 
         ' create item line to write to file
         For PlotItemIndex = 0 To UBound(plotSet, 2)
-            commandText = commandText + firstLevelIndent + itemBuf(PlotItemIndex, 1) + vbCrLf
-            commandText = commandText + secondLevelIndent + itemBuf(PlotItemIndex, 2) + vbCrLf
-            commandText = commandText + secondLevelIndent + itemBuf(PlotItemIndex, 3) + vbCrLf
+            fileText = fileText + firstLevelIndent + itemBuf(PlotItemIndex, 1) + vbCrLf
+            fileText = fileText + secondLevelIndent + itemBuf(PlotItemIndex, 2) + vbCrLf
+            fileText = fileText + secondLevelIndent + itemBuf(PlotItemIndex, 3) + vbCrLf
         Next PlotItemIndex
 
         Dim quantityText(0, 0) As String
@@ -771,34 +771,34 @@ Public Class Form1
         Next PlotItemIndex
 
         For PlotItemIndex = 0 To UBound(plotSet, 2)
-            commandText = commandText + firstLevelIndent & (quantityText(PlotItemIndex, 0)) & vbCrLf
+            fileText = fileText + firstLevelIndent & (quantityText(PlotItemIndex, 0)) & vbCrLf
 
             For PlotRowIndex = 1 To 10
-                commandText = commandText + secondLevelIndent + quantityText(PlotItemIndex, PlotRowIndex) _
+                fileText = fileText + secondLevelIndent + quantityText(PlotItemIndex, PlotRowIndex) _
                                + vbCrLf
             Next PlotRowIndex
         Next PlotItemIndex
 
         ' The header is written once. Each sample line is then written as soon as it is built, and
-        ' setting commandText to Nothing acts as an empty string for the next &.
-        plotFile.Write(commandText)
-        commandText = Nothing
+        ' setting fileText to Nothing acts as an empty string for the next &.
+        plotFile.Write(fileText)
+        fileText = Nothing
 
         For PlotRowIndex = 0 To UBound(plotSet, 1)
 
             ' Sample numbers start at 0. ItemN matches the Nth Item and Quantity tag above.
-            commandText = commandText & "<Sample Int=" & Chr(34) & PlotRowIndex & Chr(34)
+            fileText = fileText & "<Sample Int=" & Chr(34) & PlotRowIndex & Chr(34)
             For PlotItemIndex = 0 To UBound(plotSet, 2)
-                commandText = commandText & " Item" & PlotItemIndex & "=" & Chr(34) & plotSet(PlotRowIndex, PlotItemIndex) & Chr(34)
+                fileText = fileText & " Item" & PlotItemIndex & "=" & Chr(34) & plotSet(PlotRowIndex, PlotItemIndex) & Chr(34)
             Next PlotItemIndex
-            commandText = commandText & " />" & vbCrLf
-            plotFile.Write(commandText)
-            commandText = Nothing
+            fileText = fileText & " />" & vbCrLf
+            plotFile.Write(fileText)
+            fileText = Nothing
 
         Next PlotRowIndex
-        commandText = commandText & ChrW(9) & "</Plot>"
-        commandText = commandText & "</PlotFolderRoot>"
-        plotFile.Write(commandText)
+        fileText = fileText & ChrW(9) & "</Plot>"
+        fileText = fileText & "</PlotFolderRoot>"
+        plotFile.Write(fileText)
 
         plotFile.Close()
     End Sub
@@ -811,7 +811,7 @@ Public Class Form1
         Dim PlotFileName As String
         Dim PlotRowIndex, PlotItemIndex As Integer
 
-        Dim commandText As String = ""
+        Dim fileText As String = ""
 
         Dim myTime As DateTime = Now()
         Dim myUniqueTime As String
@@ -825,25 +825,25 @@ Public Class Form1
 
         ' write data items header
         For PlotItemIndex = 0 To UBound(plotSet, 2)
-            If PlotItemIndex > 0 Then commandText = commandText + ","
-            commandText = commandText + CStr(itemNames(PlotItemIndex))
+            If PlotItemIndex > 0 Then fileText = fileText + ","
+            fileText = fileText + CStr(itemNames(PlotItemIndex))
         Next PlotItemIndex
-        commandText = commandText + vbCrLf
-        plotFile.Write(commandText)
-        commandText = Nothing
+        fileText = fileText + vbCrLf
+        plotFile.Write(fileText)
+        fileText = Nothing
 
         For PlotRowIndex = 0 To UBound(plotSet, 1)
             For PlotItemIndex = 0 To UBound(plotSet, 2)
                 ' comma delimited field except the first one
-                If PlotItemIndex > 0 Then commandText = commandText + ","
+                If PlotItemIndex > 0 Then fileText = fileText + ","
                 ' build comma delimited lines of data
-                commandText = commandText + CStr(plotSet(PlotRowIndex, PlotItemIndex))
+                fileText = fileText + CStr(plotSet(PlotRowIndex, PlotItemIndex))
             Next PlotItemIndex     ' save one line of data
-            commandText = commandText + vbCrLf
-            plotFile.Write(commandText)
-            commandText = Nothing
+            fileText = fileText + vbCrLf
+            plotFile.Write(fileText)
+            fileText = Nothing
         Next PlotRowIndex
-        plotFile.Write(commandText)
+        plotFile.Write(fileText)
         plotFile.Close()
     End Sub
 
