@@ -524,7 +524,7 @@ Public Class Form1
 
         plotData = ReadPlot(plotConfig, dataItems, plotSamples, capturedSamples)
 
-        ' The loop at 485 indexes graphData by plotData rows, so plotSamples must be at least
+        ' The series loop below indexes graphData by plotData rows, so plotSamples must be at least
         ' capturedSamples. The X value is plotPeriod × sample index. For example, a period of
         ' 0.001 puts sample 3 at 0.003.
         ReDim graphData(plotSamples - 1)
